@@ -1,0 +1,1 @@
+Marker of the precompiled page: the page itself is ASP.ns_nsclabsentryform_aspx in bin/App.dll.
