@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Starts the CLABSI entry page: builds it if needed, starts PostgreSQL (its own data folder,
+# Starts the CLABSI entry page: builds it (incrementally), starts PostgreSQL (its own data folder,
 # schema applied when new), fastcgi-mono-server4 serving site/, and nginx in front, all on
 # 127.0.0.1; then prints the page's address. stop.sh stops what this started.
 set -euo pipefail
@@ -7,7 +7,7 @@ cd "$(dirname "$0")"
 ROOT=$PWD RUN=$PWD/.run PGPORT=54320 FCGIPORT=9090 WEBPORT=8090
 mkdir -p "$RUN"
 
-[ -f site/bin/App.dll ] || dotnet build src/App.vbproj
+dotnet build -v q -nologo src/App.vbproj
 [ -d node_modules ] || npm ci
 mkdir -p site/jqueryui/js site/jqueryui/css/cupertino site/js
 cp node_modules/jquery/dist/jquery.min.js node_modules/jquery-ui/dist/jquery-ui.min.js site/jqueryui/js/

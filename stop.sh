@@ -4,5 +4,5 @@ cd "$(dirname "$0")/.run" || exit 0
 for pid in nginx.pid fastcgi.pid; do
     [ -f $pid ] && kill "$(cat $pid)" 2> /dev/null; rm -f $pid
 done
-[ -f pgdata/postmaster.pid ] && kill "$(head -n 1 pgdata/postmaster.pid)"
+[ -f pgdata/postmaster.pid ] && kill -INT "$(head -n 1 pgdata/postmaster.pid)"
 exit 0
