@@ -5,7 +5,7 @@ Public Class JobTests
     <Fact>
     Public Sub J1_OpeningTheForm_ShowsTheTabsAndTheAdmissionsDiagnoses()
         Dim ipNo As String = NewAdmission()
-        Query("INSERT INTO ip_diagnosis (pt_no, ip_no, icd_code, icd_desc, icc_orgicdcode) VALUES ('P100', @p0, 'A41.9', 'Sepsis', NULL), ('P100', @p0, 'T80.2', 'Line infection', 'T80.21') RETURNING id", ipNo)
+        Query("INSERT INTO ip_diagnosis (pt_no, ip_no, icd_code, icd_desc, icc_orgicdcode) VALUES ('P100', @p0, 'A41.9', 'Sepsis', NULL), ('P100', @p0, 'T80.2', 'Line infection', 'T80.21')", ipNo)
         Dim page As New PageClient(ipNo)
         Assert.Contains("href=""#tabForm""", page.Html)
         Assert.Contains("href=""#tabDetails""", page.Html)
@@ -156,11 +156,11 @@ Public Class JobTests
     Public Sub J10_AFailureWhileLoading_IsWrittenToTheLog()
         Dim log As String = IO.Path.Combine(Site, "App_Data", "ErrorLog.txt")
         Dim before As Long = If(IO.File.Exists(log), New IO.FileInfo(log).Length, 0)
-        Query("ALTER TABLE ip_diagnosis RENAME TO ip_diagnosis_away; SELECT 1")
+        Query("ALTER TABLE ip_diagnosis RENAME TO ip_diagnosis_away")
         Try
             Dim page As New PageClient(NewAdmission())
         Finally
-            Query("ALTER TABLE ip_diagnosis_away RENAME TO ip_diagnosis; SELECT 1")
+            Query("ALTER TABLE ip_diagnosis_away RENAME TO ip_diagnosis")
         End Try
         Using reader As New IO.StreamReader(log)
             reader.BaseStream.Seek(before, IO.SeekOrigin.Begin)

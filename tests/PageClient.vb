@@ -127,9 +127,9 @@ Public Module Db
     Public Function SeedForm(ByVal ipNo As String, ByVal place As String, ByVal ParamArray tlcs() As String) As Integer
         Dim slno As Integer = CInt(Query("INSERT INTO clabsi_form (pt_no, ip_no, devicedate, cfc_deviceplace) VALUES ('P100', @p0, '2026-12-10 09:30', @p1) RETURNING cfn_slno", ipNo, place)(0))
         For Each tlc As String In tlcs
-            Query("INSERT INTO clabsi_detail (cfn_slno, clabsidetldate, tlc) VALUES (@p0, '2026-12-11 08:00', @p1) RETURNING id", slno, tlc)
+            Query("INSERT INTO clabsi_detail (cfn_slno, clabsidetldate, tlc) VALUES (@p0, '2026-12-11 08:00', @p1)", slno, tlc)
         Next
-        Query("INSERT INTO clabsi_antibiotic (cfn_slno, abdate, abstartedon, abstoppedon, noofdays) VALUES (@p0, '2026-12-10 10:00', '2026-12-10 10:00', '2026-12-17 10:00', '7') RETURNING id", slno)
+        Query("INSERT INTO clabsi_antibiotic (cfn_slno, abdate, abstartedon, abstoppedon, noofdays) VALUES (@p0, '2026-12-10 10:00', '2026-12-10 10:00', '2026-12-17 10:00', '7')", slno)
         Return slno
     End Function
 End Module
