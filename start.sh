@@ -13,7 +13,9 @@ mkdir -p site/jqueryui/js site/jqueryui/css/cupertino site/js
 cp node_modules/jquery/dist/jquery.min.js node_modules/jquery-ui/dist/jquery-ui.min.js site/jqueryui/js/
 cp node_modules/jquery-ui-themes/themes/cupertino/jquery-ui.min.css site/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
 cp -r node_modules/jquery-ui-themes/themes/cupertino/images site/jqueryui/css/cupertino/
-cp node_modules/jquery-datetimepicker/build/jquery.datetimepicker.full.min.js site/js/
+# The picker with php-date-formatter 1.3.7 in place of its bundled 1.3.4, which reads 12-hour times an hour off.
+cat node_modules/php-date-formatter/js/php-date-formatter.min.js node_modules/jquery-mousewheel/jquery.mousewheel.js \
+    node_modules/jquery-datetimepicker/build/jquery.datetimepicker.min.js > site/js/jquery.datetimepicker.full.min.js
 cp node_modules/jquery-datetimepicker/build/jquery.datetimepicker.min.css site/CSS/jquery.datetimepicker.css
 
 # PostgreSQL won't run as root: as root, its commands run as the postgres user.

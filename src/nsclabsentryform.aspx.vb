@@ -369,6 +369,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
         RunScript("$('#btnclose').hide();")
         RunScript("$('#btnPrint').hide();", True)
         _genFun.RunScript(Me, "Setwindow();", True)
+        hdnedit.Value = "S"
     End Sub
 
     Protected Sub RptClabsidetl_ItemCommand(source As Object, e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles RptClabsidetl.ItemCommand
@@ -505,7 +506,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                             Else
                                 dr("Removed") = CType(.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
                             End If
-                            dr("ItemSlno") = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
+                            dr("ItemSlno") = _slno
                             _Special = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
                             _Saved = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
                             _itemslno = CInt(dr("ItemSlno"))
@@ -689,7 +690,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                                 dr("Removed") = CType(.Items(i).FindControl("hidABRemoved"), HtmlInputHidden).Value
                             End If
 
-                            dr("ItemSlno") = CType(.Items(i).FindControl("hidABItemSlno"), HtmlInputHidden).Value
+                            dr("ItemSlno") = _slno
                             _itemslno = CInt(dr("ItemSlno"))
                             _dtitems.Rows.Add(dr)
                         End If

@@ -79,6 +79,7 @@ Public Class JobTests
         Assert.Contains("Left jugular", page.Html)
         Assert.Contains("Right femoral", page.Html)
         Assert.Equal(2, page.Names("RptClabsi", "imgView").Count)
+        Assert.Contains("10/12/2026 09:30:00", page.Html)
     End Sub
 
     <Fact>
@@ -108,13 +109,19 @@ Public Class JobTests
     <Fact>
     Public Sub J7_BackAndNewForm_GiveAnEmptyForm()
         Dim ipNo As String = NewAdmission()
-        SeedForm(ipNo, "Left jugular", "100")
+        Dim opened As Integer = SeedForm(ipNo, "Left jugular", "100")
         Dim page As New PageClient(ipNo)
+        page.OpenForm()
         page.Press("btnviewprev")
         page.Press("btnclose")
         Assert.Empty(page.Names("RptClabsi", "imgView"))
         Assert.Contains("id=""tabs""", page.Html)
         Assert.Equal("", page.Fields("txtDeviceInsertpalce"))
+        page.Fields("txtDeviceInsertdate") = Day
+        page.Fields("txtDeviceInsertpalce") = "Right femoral"
+        page.Press("btnSave")
+        Assert.Equal({"Left jugular", "Right femoral"}, Query("SELECT cfc_deviceplace FROM clabsi_form WHERE ip_no = @p0 ORDER BY cfn_slno", ipNo))
+        Assert.Equal({"100"}, Query("SELECT tlc FROM clabsi_detail WHERE cfn_slno = @p0", opened))
         page.OpenForm()
         Assert.Equal("E", page.Fields("hdnedit"))
         page.Press("btnshow")
@@ -150,6 +157,7 @@ Public Class JobTests
         Assert.Contains("onclick=""DeletePrevious(this);""", page.Html)
         Assert.Contains("$('#hidclabsislno').val(slno);", page.Html)
         Assert.Contains("$('#btnDelete').click();", page.Html)
+        Assert.Contains("$(document).on('click', '#btnPrint'", page.Html)
     End Sub
 
     <Fact>

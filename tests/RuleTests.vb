@@ -50,6 +50,28 @@ Public Class RuleTests
         Assert.Equal({"300"}, Query("SELECT tlc FROM clabsi_detail WHERE cfn_slno = @p0", slno))
     End Sub
 
+    ' A dropped unsaved row renumbers the rows below it by position, so that they can still be edited.
+    <Fact>
+    Public Sub DeleteRow_OfAnUnsavedRow_LeavesTheRowsBelowItEditable()
+        Dim page As New PageClient(NewAdmission())
+        For Each tlc As String In {"100", "200", "300"}
+            page.AddDetail(Day, tlc)
+        Next
+        page.Click("RptClabsidetl", "imgDelete", 1)
+        page.Click("RptClabsidetl", "imgEdit", 1)
+        page.Entry("RptClabsidetl", "txtTLC") = "333"
+        page.Click("RptClabsidetl", "imgAdd")
+        Assert.Equal({"100", "333"}, page.Column("RptClabsidetl", "hdnTLC"))
+        For Each days As String In {"1", "2", "3"}
+            page.AddAntibiotic(Day, Day, Day, days)
+        Next
+        page.Click("RptAntibiotic", "imgDelete", 1)
+        page.Click("RptAntibiotic", "imgEdit", 1)
+        page.Entry("RptAntibiotic", "txtABnoofdays") = "9"
+        page.Click("RptAntibiotic", "imgAdd")
+        Assert.Equal({"1", "9"}, page.Column("RptAntibiotic", "hdnABnoofdays"))
+    End Sub
+
     <Fact>
     Public Sub DateText_RoundTripsInTheFormatOfThePickers()
         Const format As String = "dd/MM/yyyy hh:mm:ss tt"
