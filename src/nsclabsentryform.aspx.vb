@@ -133,6 +133,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
         Dim DtAntibioticdetl As New DataTable
         Dim dateformat As String = "dd/MM/yyyy hh:mm:ss tt"
         Try
+            ClearControls()
             Dtclabsi = _objclabsi.LoadCLABSEFormDetails(Request("Pt_No"), Request("IpNo"), slno)
             If Dtclabsi.Rows.Count > 0 Then
                 If Not IsDBNull(Dtclabsi.Rows(0)("CFN_SLNO")) Then
@@ -450,7 +451,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                     dr("Fever") = CType(_row.FindControl("txtFever"), HtmlInputText).Value
                     dr("Specimen") = CType(_row.FindControl("txtSpecimen"), HtmlInputText).Value
                     dr("CultureReport") = CType(_row.FindControl("txtcultureReport"), HtmlInputText).Value
-                    If _dtitems.Select("Slno='" & CType(_row.FindControl("hidFootItemSlno"), HtmlInputHidden).Value & "'").Count = 0 Then
+                    If _dtitems.Select("ItemSlno='" & CType(_row.FindControl("hidFootItemSlno"), HtmlInputHidden).Value & "'").Count = 0 Then
                         _dtitems.Rows.Add(dr)
                     End If
                 End With
@@ -636,7 +637,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                     dr("ABStartedon") = CType(_row.FindControl("txtABStartedon"), HtmlInputText).Value
                     dr("ABStoppedon") = CType(_row.FindControl("txtABStoppedon"), HtmlInputText).Value
                     dr("noofdays") = CType(_row.FindControl("txtABnoofdays"), HtmlInputText).Value
-                    If _dtitems.Select("Slno='" & CType(_row.FindControl("hidABFootItemSlno"), HtmlInputHidden).Value & "'").Count = 0 Then
+                    If _dtitems.Select("ItemSlno='" & CType(_row.FindControl("hidABFootItemSlno"), HtmlInputHidden).Value & "'").Count = 0 Then
                         _dtitems.Rows.Add(dr)
                     End If
                     _dtitems.AcceptChanges()

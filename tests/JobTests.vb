@@ -104,6 +104,10 @@ Public Class JobTests
         Assert.Equal({"Right jugular"}, Query("SELECT cfc_deviceplace FROM clabsi_form WHERE ip_no = @p0", ipNo))
         Assert.Equal({"150", "300"}, Query("SELECT tlc FROM clabsi_detail WHERE cfn_slno = @p0 ORDER BY id", slno))
         Assert.Equal({"7"}, Query("SELECT noofdays FROM clabsi_antibiotic WHERE cfn_slno = @p0", slno))
+        SeedForm(ipNo, "Right femoral")
+        page.AddDetail(Day, "999")
+        page.OpenForm(1)
+        Assert.Empty(page.Column("RptClabsidetl", "hdnTLC"))
     End Sub
 
     <Fact>
