@@ -53,10 +53,9 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
-            Dim genfun As New GenFunction
             hdnedit.Value = "S"
             FillRepeater()
-            genfun.CheckSession()
+            _genFun.CheckSession()
             ClearControls()
             LoadDiagnosis()
             _genFun.RunScript(Me, "CheckOther();")
@@ -127,7 +126,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
 
     Private Sub LoadClabsiFormDetails(Optional ByVal slno As String = "")
         Dim _objclabsi As New NSClabseFormBLL
-        Dim _ClabsiformDto As New NSClabseFormDto
         Dim Dtclabsi As New DataTable
         Dim DtClabsidetl As New DataTable
         Dim DtAntibioticdetl As New DataTable
@@ -176,7 +174,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
 
     Private Sub LoadDetails()
         Dim _objclabsi As New NSClabseFormBLL
-        Dim _ClabsiformDto As New NSClabseFormDto
         Dim Dtclabsi As New DataTable
         Try
             Dtclabsi = _objclabsi.LoadCLABSEFormDetails(Request("Pt_No"), Request("IpNo"))
@@ -195,13 +192,9 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
     Private Function SaveClabsiFormDetails() As Boolean
         Dim _objclabsi As New NSClabseFormBLL
         Dim _ClabsiformDto As New NSClabseFormDto
-        Dim dateval As New DateTime
         Dim _ClabsiIPDetl As New NSClabseFormDto
         Dim _ClabsiformDetl As New List(Of NSClabseFormDto)
         Dim _AntibioticDetl As New List(Of NSClabseFormDto)
-        Dim _IsEdited As New ArrayList
-        Dim _IsRemoved As New ArrayList
-        Dim _IsSaved As New ArrayList
         Dim dtantistarted As DateTime
         Dim dtantistopped As DateTime
         Dim clabsistarted As DateTime
@@ -244,9 +237,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                 _ClabsiIPDetl.IsRemoved = IIf(CType(.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value = 1, True, False)
                 _ClabsiIPDetl.IsSaved = IIf(CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value = 0, False, True)
 
-                If _ClabsiIPDetl.IsEdited = True Then _IsEdited.Add(1)
-                If _ClabsiIPDetl.IsRemoved = True Then _IsRemoved.Add(1)
-                If _ClabsiIPDetl.IsSaved = True Then _IsSaved.Add(1)
                 _ClabsiformDetl.Add(_ClabsiIPDetl)
             Next
         End With
@@ -275,9 +265,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                 _AntibioticDtl.IsEdited = IIf(CType(.Items(i).FindControl("hidABEdited"), HtmlInputHidden).Value = 1, True, False)
                 _AntibioticDtl.IsRemoved = IIf(CType(.Items(i).FindControl("hidABRemoved"), HtmlInputHidden).Value = 1, True, False)
                 _AntibioticDtl.IsSaved = IIf(CType(.Items(i).FindControl("hidABSaved"), HtmlInputHidden).Value = 0, False, True)
-                If _AntibioticDtl.IsEdited = True Then _IsEdited.Add(1)
-                If _AntibioticDtl.IsRemoved = True Then _IsRemoved.Add(1)
-                If _AntibioticDtl.IsSaved = True Then _IsSaved.Add(1)
                 _AntibioticDetl.Add(_AntibioticDtl)
             Next
         End With
@@ -379,8 +366,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
         Dim dr As DataRow
         Dim _slno As Integer = 0
         Dim _itemslno As Integer = 0
-        Dim _Saved As String
-        Dim _Special As String
         _dtitems.Columns.Add("Slno")
         _dtitems.Columns.Add("ItemSlno")
         _dtitems.Columns.Add("Count")
@@ -414,7 +399,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                         dr = _dtitems.NewRow()
                         _slno = _slno + 1
                         dr("Slno") = _slno
-                        dr("ItemSlno") = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
                         dr("clabsidetlDate") = CType(.Items(i).FindControl("hdnclabsidate"), HtmlInputHidden).Value
                         dr("TLC") = CType(.Items(i).FindControl("hdnTLC"), HtmlInputHidden).Value
                         dr("Fever") = CType(.Items(i).FindControl("hdnfever"), HtmlInputHidden).Value
@@ -508,8 +492,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                                 dr("Removed") = CType(.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
                             End If
                             dr("ItemSlno") = _slno
-                            _Special = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
-                            _Saved = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
                             _itemslno = CInt(dr("ItemSlno"))
                             _dtitems.Rows.Add(dr)
                         End If
@@ -550,8 +532,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
         Dim _slno As Integer = 0
         Dim _itemslno As Integer = 0
         Dim Startedon, stoppedon As DateTime
-        Dim _Special As String
-        Dim _Saved As String
 
         _dtitems.Columns.Add("Slno")
         _dtitems.Columns.Add("ItemSlno")
@@ -599,7 +579,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                         dr = _dtitems.NewRow()
                         _slno = _slno + 1
                         dr("Slno") = _slno
-                        dr("ItemSlno") = CType(.Items(i).FindControl("hidABItemSlno"), HtmlInputHidden).Value
                         dr("ABDate") = CType(.Items(i).FindControl("hdnAntibioticDate"), HtmlInputHidden).Value
                         dr("ABStartedon") = CType(.Items(i).FindControl("hdnABStartedon"), HtmlInputHidden).Value
                         dr("ABStoppedon") = CType(.Items(i).FindControl("hdnABStoppedon"), HtmlInputHidden).Value
@@ -626,7 +605,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                         dr = _dtitems.NewRow()
                         _slno = _slno + 1
                         dr("Slno") = _slno
-                        dr("Edited") = 0
                         dr("Edited") = 0
                         dr("Saved") = 0
                         dr("Removed") = 0
@@ -683,8 +661,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                             dr("noofdays") = CType(.Items(i).FindControl("hdnABnoofdays"), HtmlInputHidden).Value
                             dr("Saved") = CType(.Items(i).FindControl("hidABSaved"), HtmlInputHidden).Value
                             dr("Edited") = CType(.Items(i).FindControl("hidABEdited"), HtmlInputHidden).Value
-                            _Special = CType(.Items(i).FindControl("hidABItemSlno"), HtmlInputHidden).Value
-                            _Saved = CType(.Items(i).FindControl("hidABSaved"), HtmlInputHidden).Value
                             If e.CommandArgument = CType(.Items(i).FindControl("hidABItemSlno"), HtmlInputHidden).Value And CType(.Items(i).FindControl("hidABSaved"), HtmlInputHidden).Value = 1 Then
                                 dr("Removed") = 1
                             Else
@@ -730,7 +706,6 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
 
     Protected Sub RptClabsi_ItemCommand(source As Object, e As RepeaterCommandEventArgs) Handles RptClabsi.ItemCommand
 
-        Dim _id As Integer = 0
         Dim slno As String
         Select Case e.CommandName
             Case "ViewRow"
