@@ -104,12 +104,12 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
             Dtdiagnosis = objBil.GetAllDiagnosis(Request("IpNo"), Request("Pt_No"))
             If Dtdiagnosis.Rows.Count > 0 Then
 
-                For Each dow As DataRow In Dtdiagnosis.Rows
-                    If Not IsDBNull(dow("ICD_CODE")) And Not IsDBNull(dow("ICD_DESC")) Then
-                        If Not IsDBNull(dow("ICC_ORGICDCODE")) Then
-                            SbDiagnosis.AppendLine(dow("ICD_DESC") & "(" & dow("ICC_ORGICDCODE") & ") ")
+                For Each row As DataRow In Dtdiagnosis.Rows
+                    If Not IsDBNull(row("ICD_CODE")) And Not IsDBNull(row("ICD_DESC")) Then
+                        If Not IsDBNull(row("ICC_ORGICDCODE")) Then
+                            SbDiagnosis.AppendLine(row("ICD_DESC") & "(" & row("ICC_ORGICDCODE") & ") ")
                         Else
-                            SbDiagnosis.AppendLine(dow("ICD_DESC") & "(" & dow("ICD_CODE") & ") ")
+                            SbDiagnosis.AppendLine(row("ICD_DESC") & "(" & row("ICD_CODE") & ") ")
                         End If
                     End If
 
@@ -199,9 +199,9 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
         Dim dtantistopped As DateTime
         Dim clabsistarted As DateTime
 
-        _ClabsiformDto.PT_NO = Request("PT_NO").ToString.Trim
-        _ClabsiformDto.IP_NO = Request("IpNo").ToString.Trim
-        _ClabsiformDto.DoCode = Request("DoCode").ToString.Trim
+        _ClabsiformDto.PT_NO = Request("PT_NO").Trim
+        _ClabsiformDto.IP_NO = Request("IpNo").Trim
+        _ClabsiformDto.DoCode = Request("DoCode").Trim
         _ClabsiformDto.Diagnosis = txtDiagnosis.Value.Trim
         If txtDeviceInsertdate.Value = "" Then
             _genFun.RunScript(Me, "ShowError('Warning','Please Select Date of device insertion');")
@@ -213,11 +213,11 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
             Return False
         End If
         _genFun.ConvertToDate(txtDeviceInsertdate.Value, _ClabsiformDto.DeviceInsertionDate, "dd/MM/yyyy hh:mm:ss tt")
-        _ClabsiformDto.DeviceInsertionPlace = txtDeviceInsertpalce.Value.ToString.Trim
-        _ClabsiformDto.noofdays = txtcentrallinedays.Value.ToString.Trim
+        _ClabsiformDto.DeviceInsertionPlace = txtDeviceInsertpalce.Value.Trim
+        _ClabsiformDto.noofdays = txtcentrallinedays.Value.Trim
         _genFun.ConvertToDate(txtdateofevent.Value, _ClabsiformDto.Dateofevent, "dd/MM/yyyy hh:mm:ss tt")
-        _ClabsiformDto.HistoryofPatient = txtHistory.Value.ToString.Trim
-        _ClabsiformDto.CFNSLNO = hdncfnslno.Value.ToString.Trim
+        _ClabsiformDto.HistoryofPatient = txtHistory.Value.Trim
+        _ClabsiformDto.CFNSLNO = hdncfnslno.Value.Trim
 
 
         With RptClabsidetl
@@ -268,7 +268,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                 _AntibioticDetl.Add(_AntibioticDtl)
             Next
         End With
-        Return _objclabsi.SaveCLABSEFormDetails(_ClabsiformDto, _ClabsiformDetl, _AntibioticDetl, (hdnedit.Value))
+        Return _objclabsi.SaveCLABSEFormDetails(_ClabsiformDto, _ClabsiformDetl, _AntibioticDetl, hdnedit.Value)
     End Function
 
     Private Sub ClearControls()
@@ -715,7 +715,7 @@ Public Class NS_NSCLABSEntryForm : Inherits System.Web.UI.Page
                 divprevious.Visible = False
                 tabs.Visible = True
                 RptClabsi.Visible = False
-                hdnslno.Value = slno.ToString.Trim
+                hdnslno.Value = slno.Trim
                 LoadClabsiFormDetails(slno)
                 RunScript("$('#btnclose').hide();", True)
                 hdnedit.Value = "E"
