@@ -1,9 +1,9 @@
-' One test a job of the page (../shared/PLAN.md, J1 to J10), through the started site.
+' One test a job of the page, through the started site.
 Public Class JobTests
     Private Const Day As String = "10/12/2026 09:30:00 AM"
 
     <Fact>
-    Public Sub J1_OpeningTheForm_ShowsTheTabsAndTheAdmissionsDiagnoses()
+    Public Sub OpeningTheForm_ShowsTheTabsAndTheAdmissionsDiagnoses()
         Dim ipNo As String = NewAdmission()
         Query("INSERT INTO ip_diagnosis (pt_no, ip_no, icd_code, icd_desc, icc_orgicdcode) VALUES ('P100', @p0, 'A41.9', 'Sepsis', NULL), ('P100', @p0, 'T80.2', 'Line infection', 'T80.21')", ipNo)
         Dim page As New PageClient(ipNo)
@@ -13,7 +13,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_DetailRows_AreAddedEditedDeletedAndCleared()
+    Public Sub DetailRows_AreAddedEditedDeletedAndCleared()
         Dim page As New PageClient(NewAdmission())
         page.AddDetail("11/12/2026 08:00:00 AM", "12000")
         page.AddDetail("12/12/2026 08:00:00 AM", "15000")
@@ -31,7 +31,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_AntibioticRows_AreAddedEditedDeletedAndCleared()
+    Public Sub AntibioticRows_AreAddedEditedDeletedAndCleared()
         Dim page As New PageClient(NewAdmission())
         page.AddAntibiotic(Day, Day, "17/12/2026 09:30:00 AM", "7")
         page.AddAntibiotic(Day, Day, "12/12/2026 09:30:00 AM", "2")
@@ -49,7 +49,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_SavingANewForm_StoresItClearsTheFormAndAsksToPrint()
+    Public Sub SavingANewForm_StoresItClearsTheFormAndAsksToPrint()
         Dim ipNo As String = NewAdmission()
         Dim page As New PageClient(ipNo)
         page.Fields("txtDeviceInsertdate") = Day
@@ -69,7 +69,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ViewPrevious_ListsTheAdmissionsForms()
+    Public Sub ViewPrevious_ListsTheAdmissionsForms()
         Dim ipNo As String = NewAdmission()
         Dim first As Integer = SeedForm(ipNo, "Left jugular")
         Dim second As Integer = SeedForm(ipNo, "Right femoral")
@@ -83,7 +83,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_OpeningAnEarlierForm_FillsItAndSaveUpdatesIt()
+    Public Sub OpeningAnEarlierForm_FillsItAndSaveUpdatesIt()
         Dim ipNo As String = NewAdmission()
         Dim slno As Integer = SeedForm(ipNo, "Left jugular", "100", "200")
         Dim page As New PageClient(ipNo)
@@ -111,7 +111,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_BackAndNewForm_GiveAnEmptyForm()
+    Public Sub BackAndNewForm_GiveAnEmptyForm()
         Dim ipNo As String = NewAdmission()
         Dim opened As Integer = SeedForm(ipNo, "Left jugular", "100")
         Dim page As New PageClient(ipNo)
@@ -135,7 +135,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_DeletingAnEarlierForm_TakesItOffTheList()
+    Public Sub DeletingAnEarlierForm_TakesItOffTheList()
         Dim ipNo As String = NewAdmission()
         Dim kept As Integer = SeedForm(ipNo, "Left jugular", "100")
         Dim deleted As Integer = SeedForm(ipNo, "Right femoral", "200")
@@ -150,7 +150,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_ThePageDefinesTheClientFunctionsTheServerCalls()
+    Public Sub ThePageDefinesTheClientFunctionsTheServerCalls()
         Dim ipNo As String = NewAdmission()
         SeedForm(ipNo, "Left jugular")
         Dim page As New PageClient(ipNo)
@@ -165,7 +165,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_AFailureWhileLoading_IsWrittenToTheLog()
+    Public Sub AFailureWhileLoading_IsWrittenToTheLog()
         Dim log As String = IO.Path.Combine(Site, "App_Data", "ErrorLog.txt")
         Dim before As Long = If(IO.File.Exists(log), New IO.FileInfo(log).Length, 0)
         Query("ALTER TABLE ip_diagnosis RENAME TO ip_diagnosis_away")
